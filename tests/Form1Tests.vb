@@ -88,6 +88,10 @@ Public Class Form1Tests
         Click(box, "OK")
     End Sub
 
+    Private Sub ClickOpen(ByVal ParamArray answers As Action(Of Form)())
+        Answering(AddressOf Find(Of Button)("btnOpen").PerformClick, answers)
+    End Sub
+
     Private Sub Drop(ByVal ParamArray files As String())
         Answering(Sub() CallHandler("btnOpen_DragDrop", "btnOpen", New DragEventArgs(New DataObject(DataFormats.FileDrop, files), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy)), AddressOf Ok)
     End Sub
@@ -124,7 +128,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub OpenOnePictureShowsItInBothPreviewsWithItsSize()
         Dim picture As String = NewPicture("one.png", 300, 200)
-        Answering(AddressOf Find(Of Button)("btnOpen").PerformClick, Choose(picture))
+        ClickOpen(Choose(picture))
         Assert.Equal(New Size(300, 200), Find(Of PictureBox)("pbIn").Image.Size)
         Assert.Equal(New Size(300, 200), Find(Of PictureBox)("pbOut").Image.Size)
         Assert.Equal("{Width=300, Height=200}", Find(Of Label)("lblPicInDim").Text)
@@ -133,7 +137,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub ResampleAndSaveWritesTheOpenedPictureKeepingItsAspectAndShowsIt()
-        Answering(AddressOf Find(Of Button)("btnOpen").PerformClick, Choose(NewPicture("tall.png", 1000, 2000)))
+        ClickOpen(Choose(NewPicture("tall.png", 1000, 2000)))
         Find(Of Button)("Button1").PerformClick()
         Using image As Image = Saved("tall_.jpg")
             Assert.Equal(New Size(240, 480), image.Size)
@@ -147,14 +151,14 @@ Public Class Form1Tests
     <Fact>
     Public Sub ResampleWithNoPictureOpenedDoesNothing()
         Find(Of Button)("Button1").PerformClick()
-        Answering(AddressOf Find(Of Button)("btnOpen").PerformClick, Sub(dialog) Click(dialog, "Cancel"))
+        ClickOpen(Sub(dialog) Click(dialog, "Cancel"))
         Find(Of Button)("Button1").PerformClick()
         Assert.Null(Find(Of PictureBox)("pbOut").Image)
     End Sub
 
     <Fact>
     Public Sub OpeningSeveralPicturesSavesEachOne()
-        Answering(AddressOf Find(Of Button)("btnOpen").PerformClick, Choose(NewPicture("a.png", 64, 48), NewPicture("b.png", 64, 48)), AddressOf Ok)
+        ClickOpen(Choose(NewPicture("a.png", 64, 48), NewPicture("b.png", 64, 48)), AddressOf Ok)
         Assert.True(File.Exists(Path.Combine(folder, "a_.jpg")))
         Assert.True(File.Exists(Path.Combine(folder, "b_.jpg")))
         Assert.Equal({"2 Pictures Resampled"}, messages)
