@@ -49,6 +49,12 @@ Public Class Form1Tests
         Return Image.FromFile(Path.Combine(folder, name))
     End Function
 
+    Private Function SavedSize(ByVal name As String) As Size
+        Using image As Image = Saved(name)
+            Return image.Size
+        End Using
+    End Function
+
     Private Shared Function SizeText(ByVal file As String) As String
         Return "SIZE " & Math.Round(New FileInfo(file).Length / 1000, MidpointRounding.AwayFromZero) & "K"
     End Function
@@ -207,22 +213,16 @@ Public Class Form1Tests
     Public Sub SizeIsFittedStretchedOrKeptWithOptimizeOnly()
         Dim picture As String = NewPicture("wide.png", 2000, 1000)
         form.resizePicture(picture)
-        Using image As Image = Saved("wide_.jpg")
-            Assert.Equal(New Size(640, 320), image.Size)
-        End Using
+        Assert.Equal(New Size(640, 320), SavedSize("wide_.jpg"))
         Find(Of CheckBox)("chbAspect").Checked = False
         form.resizePicture(picture)
-        Using image As Image = Saved("wide_.jpg")
-            Assert.Equal(New Size(640, 480), image.Size)
-        End Using
+        Assert.Equal(New Size(640, 480), SavedSize("wide_.jpg"))
         Find(Of CheckBox)("chbOpt").Checked = True
         Assert.False(Find(Of TextBox)("txtWidth").Visible Or Find(Of TextBox)("txtHeight").Visible Or Find(Of CheckBox)("chbAspect").Visible)
         Assert.True(Find(Of Label)("lblRes").Visible)
         Assert.Equal("Convert and" & vbCrLf & "Optimize Only", Find(Of Label)("lblRes").Text)
         form.resizePicture(picture)
-        Using image As Image = Saved("wide_.jpg")
-            Assert.Equal(New Size(2000, 1000), image.Size)
-        End Using
+        Assert.Equal(New Size(2000, 1000), SavedSize("wide_.jpg"))
         Find(Of CheckBox)("chbOpt").Checked = False
         Assert.True(Find(Of TextBox)("txtWidth").Visible And Find(Of TextBox)("txtHeight").Visible And Find(Of CheckBox)("chbAspect").Visible)
         Assert.False(Find(Of Label)("lblRes").Visible)
