@@ -63,6 +63,7 @@ Public Class Form1
         lblInSize.Text = Format
     End Sub
     Public Function MultipleFiles()
+        If Not sizeIsSet() Then Exit Function
         Dim numberFiles As Integer = myFileNameS.Length
         ' Uses the class field Counter as the loop variable, so its value after a batch equals the
         ' file count.
@@ -85,6 +86,7 @@ Public Class Form1
                 Exit Sub
             End Try
         End If
+        If Not sizeIsSet() Then Exit Sub
         Me.pbOut.Image = Me.pbIn.Image
         resizePicture()
     End Sub
@@ -131,8 +133,8 @@ Public Class Form1
         Dim resizedImage As Bitmap
 
         'reset dimensions
-        Dim dimWidth As Integer = CInt(txtWidth.Text)
-        Dim dimHeight As Integer = CInt(txtHeight.Text)
+        Dim dimWidth As Integer = Val(txtWidth.Text)
+        Dim dimHeight As Integer = Val(txtHeight.Text)
         Dim originalHeigh, originalWidth As Integer
         Dim newHeight, newWidth As Integer
 
@@ -234,8 +236,8 @@ Public Class Form1
         Dim myMemoryStream As MemoryStream
 
         'reset dimensions
-        Dim dimWidth As Integer = CInt(txtWidth.Text)
-        Dim dimHeight As Integer = CInt(txtHeight.Text)
+        Dim dimWidth As Integer = Val(txtWidth.Text)
+        Dim dimHeight As Integer = Val(txtHeight.Text)
         Dim originalHeigh, originalWidth As Integer
         Dim newHeight, newWidth As Integer
 
@@ -305,6 +307,16 @@ Public Class Form1
 
     End Function
 
+    ''' <summary>
+    ''' Unless OptimizeOnly keeps the original size, tells the user and returns False when X or Y
+    ''' is empty or 0.
+    ''' </summary>
+    Private Function sizeIsSet() As Boolean
+        If chbOpt.Checked Or (Val(txtWidth.Text) >= 1 And Val(txtHeight.Text) >= 1) Then Return True
+        MsgBox("Please enter a width and height above 0")
+        Return False
+    End Function
+
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
@@ -324,7 +336,7 @@ Public Class Form1
         ' A single dropped file is saved without updating the previews.
         If myFileNameS.Length > 1 Then
             MultipleFiles()
-        Else
+        ElseIf sizeIsSet() Then
             resizePicture(myFileNameS(0))
             MsgBox("1 File Resampled")
         End If

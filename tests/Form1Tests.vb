@@ -16,6 +16,7 @@ Public Class Form1Tests
     Private ReadOnly browserLog As String = Path.Combine(folder, "browser.log")
     Private ReadOnly messages As New List(Of String)
     Private ReadOnly form As New Form1
+    Private Const NoSize As String = "Please enter a width and height above 0"
 
     Public Sub New()
         Directory.CreateDirectory(folder)
@@ -152,6 +153,9 @@ Public Class Form1Tests
         Assert.Equal(New Size(240, 480), Find(Of PictureBox)("pbOut").Image.Size)
         Assert.Equal("{Width=240, Height=480}", Find(Of Label)("lblPicOutDim").Text)
         Assert.Equal(SizeText(Path.Combine(folder, "tall_.jpg")), Find(Of Label)("lblOutSize").Text)
+        Find(Of TextBox)("txtWidth").Text = ""
+        Answering(AddressOf Find(Of Button)("Button1").PerformClick, AddressOf Ok)
+        Assert.Equal({NoSize}, messages)
     End Sub
 
     <Fact>
@@ -177,7 +181,11 @@ Public Class Form1Tests
         Drop(NewPicture("a.png", 64, 48), NewPicture("b.png", 64, 48))
         Assert.True(File.Exists(Path.Combine(folder, "a_.jpg")))
         Assert.True(File.Exists(Path.Combine(folder, "b_.jpg")))
-        Assert.Equal({"1 File Resampled", "2 Pictures Resampled"}, messages)
+        Find(Of TextBox)("txtWidth").Text = "0"
+        Drop(NewPicture("c.png", 64, 48))
+        Drop(NewPicture("d.png", 64, 48), NewPicture("e.png", 64, 48))
+        Assert.False(File.Exists(Path.Combine(folder, "c_.jpg")) Or File.Exists(Path.Combine(folder, "d_.jpg")))
+        Assert.Equal({"1 File Resampled", "2 Pictures Resampled", NoSize, NoSize}, messages)
     End Sub
 
     <Fact>
@@ -221,6 +229,7 @@ Public Class Form1Tests
         Assert.False(Find(Of TextBox)("txtWidth").Visible Or Find(Of TextBox)("txtHeight").Visible Or Find(Of CheckBox)("chbAspect").Visible)
         Assert.True(Find(Of Label)("lblRes").Visible)
         Assert.Equal("Convert and" & vbCrLf & "Optimize Only", Find(Of Label)("lblRes").Text)
+        Find(Of TextBox)("txtWidth").Text = "" ' hidden and unused
         form.resizePicture(picture)
         Assert.Equal(New Size(2000, 1000), SavedSize("wide_.jpg"))
         Find(Of CheckBox)("chbOpt").Checked = False
