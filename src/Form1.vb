@@ -183,7 +183,7 @@ Public Class Form1
         g.Dispose()
 
         'Create the file so it can be outputed with an extention .gif, /jpg, etc.
-        myFileNameR = Mid(myImage, 1, Len(myImage) - 4) & "_" & ext
+        myFileNameR = Mid(myImage, 1, Len(myImage) - Len(Path.GetExtension(myImage))) & "_" & ext
         resizedImage.Save(myFileNameR, extention)
 
         'Dispose both images
@@ -277,7 +277,7 @@ Public Class Form1
         g.Dispose()
 
         'Create the file so it can be outputed with an extention .gif, /jpg, etc.
-        myFileNameR = Mid(myFileName, 1, Len(myFileName) - 4) & "_" & ext
+        myFileNameR = Mid(myFileName, 1, Len(myFileName) - Len(Path.GetExtension(myFileName))) & "_" & ext
         resizedImage.Save(myFileNameR, extention)
 
         'Dispose both images
