@@ -51,10 +51,12 @@ Public Class Form1
             End If
         End With
         Dim imageLen As Integer
+        If pbIn.Image IsNot Nothing Then pbIn.Image.Dispose()
+        If pbOut.Image IsNot Nothing Then pbOut.Image.Dispose()
         pbIn.Image = System.Drawing.Image.FromFile(myFileName)
         pbOut.Image = System.Drawing.Image.FromFile(myFileName)
         pbOut.Update()
-        lblPicInDim.Text = System.Drawing.Image.FromFile(myFileName).Size.ToString
+        lblPicInDim.Text = pbIn.Image.Size.ToString
         imageLen = CInt(FileLen(myFileName))
         Dim Format As String
         ' The trailing comma divides by 1000 and rounds. For example, 153600 bytes shows as "SIZE
