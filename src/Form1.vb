@@ -128,7 +128,7 @@ Public Class Form1
             ext = ".gif"
         End If
         'Open the original Image.
-        Dim OriginaldImage As New Bitmap(myImage)
+        Dim OriginalImage As New Bitmap(myImage)
         'Set the size of your bitmap object to the size of the image, passed as an argument.
         Dim width As Integer
         Dim height As Integer
@@ -137,24 +137,24 @@ Public Class Form1
         'reset dimensions
         Dim dimWidth As Integer = Val(txtWidth.Text)
         Dim dimHeight As Integer = Val(txtHeight.Text)
-        Dim originalHeigh, originalWidth As Integer
+        Dim originalHeight, originalWidth As Integer
         Dim newHeight, newWidth As Integer
 
         'aspect ratio
         If chbAspect.Checked = True And chbAspect.Visible = True Then
-            originalHeigh = OriginaldImage.Height
-            originalWidth = OriginaldImage.Width
+            originalHeight = OriginalImage.Height
+            originalWidth = OriginalImage.Width
 
             ' Compares the two aspect ratios by cross-multiplying, so no division is needed. When
             ' the target box is relatively wider than the image, height is the limit; otherwise
             ' width is. For example, a 1000x2000 image in a 640x480 box gives 1,280,000 >=
             ' 480,000, so the result is 240x480.
-            If Int(dimWidth * originalHeigh) >= Int(dimHeight * originalWidth) Then
+            If Int(dimWidth * originalHeight) >= Int(dimHeight * originalWidth) Then
                 ' The division gives a Double, which is rounded when stored in the Integer.
-                newWidth = (originalWidth * dimHeight) / originalHeigh
+                newWidth = (originalWidth * dimHeight) / originalHeight
                 newHeight = dimHeight
-            ElseIf Int(dimWidth * originalHeigh) < Int(dimHeight * originalWidth) Then
-                newHeight = (dimWidth * originalHeigh) / originalWidth
+            ElseIf Int(dimWidth * originalHeight) < Int(dimHeight * originalWidth) Then
+                newHeight = (dimWidth * originalHeight) / originalWidth
                 newWidth = dimWidth
             End If
 
@@ -165,8 +165,8 @@ Public Class Form1
         ' Runs after the aspect fit and overrides it, keeping the original pixel size so only the
         ' format changes.
         If chbOpt.Checked = True Then
-            dimWidth = OriginaldImage.Width
-            dimHeight = OriginaldImage.Height
+            dimWidth = OriginalImage.Width
+            dimHeight = OriginalImage.Height
         End If
 
         width = dimWidth
@@ -179,8 +179,8 @@ Public Class Form1
         g.InterpolationMode = InterpolationMode.HighQualityBicubic
         ' Stretches the whole source onto the whole new bitmap, so any aspect fit must already be
         ' in width and height.
-        g.DrawImage(OriginaldImage, New Rectangle(0, 0, width, height), _
-            New Rectangle(0, 0, OriginaldImage.Width, OriginaldImage.Height), _
+        g.DrawImage(OriginalImage, New Rectangle(0, 0, width, height), _
+            New Rectangle(0, 0, OriginalImage.Width, OriginalImage.Height), _
             GraphicsUnit.Pixel)
         g.Dispose()
 
@@ -189,7 +189,7 @@ Public Class Form1
         resizedImage.Save(myFileNameR, extention)
 
         'Dispose both images
-        OriginaldImage.Dispose()
+        OriginalImage.Dispose()
         resizedImage.Dispose()
 
     End Function
@@ -240,19 +240,19 @@ Public Class Form1
         'reset dimensions
         Dim dimWidth As Integer = Val(txtWidth.Text)
         Dim dimHeight As Integer = Val(txtHeight.Text)
-        Dim originalHeigh, originalWidth As Integer
+        Dim originalHeight, originalWidth As Integer
         Dim newHeight, newWidth As Integer
 
         'aspect ratio
         If chbAspect.Checked = True And chbAspect.Visible = True Then
-            originalHeigh = OriginalImage.Height
+            originalHeight = OriginalImage.Height
             originalWidth = OriginalImage.Width
 
-            If Int(dimWidth * originalHeigh) >= Int(dimHeight * originalWidth) Then
-                newWidth = (originalWidth * dimHeight) / originalHeigh
+            If Int(dimWidth * originalHeight) >= Int(dimHeight * originalWidth) Then
+                newWidth = (originalWidth * dimHeight) / originalHeight
                 newHeight = dimHeight
-            ElseIf Int(dimWidth * originalHeigh) < Int(dimHeight * originalWidth) Then
-                newHeight = (dimWidth * originalHeigh) / originalWidth
+            ElseIf Int(dimWidth * originalHeight) < Int(dimHeight * originalWidth) Then
+                newHeight = (dimWidth * originalHeight) / originalWidth
                 newWidth = dimWidth
             End If
 
