@@ -206,23 +206,23 @@ Public Class Form1
             ext = ".jpg"
         End If
         If rbBmp.Checked = True Then
-            extention = ImageFormat.bmp
+            extention = ImageFormat.Bmp
             ext = ".bmp"
         End If
         If rbPng.Checked = True Then
-            extention = ImageFormat.png
+            extention = ImageFormat.Png
             ext = ".png"
         End If
         If rbWmf.Checked = True Then
-            extention = ImageFormat.wmf
+            extention = ImageFormat.Wmf
             ext = ".wmf"
         End If
         If rbTiff.Checked = True Then
-            extention = imageformat.tiff
+            extention = ImageFormat.Tiff
             ext = ".tif"
         End If
         If rbGiff.Checked = True Then
-            extention = imageFormat.gif
+            extention = ImageFormat.Gif
             ext = ".gif"
         End If
 
