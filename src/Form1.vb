@@ -369,8 +369,8 @@ Public Class Form1
 
     Private Sub txtWidth_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtWidth.KeyPress
         If e.KeyChar = ChrW(Keys.Back) Then Exit Sub
-        ' Only digit keys and Backspace reach the box, so typing cannot add signs or decimals for
-        ' CInt to read.
+        ' Only digit keys and Backspace reach the box, so typing cannot add signs or decimals to
+        ' the size.
         If Not IsNumeric(e.KeyChar) Then e.Handled = True
     End Sub
 

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports PictureGirdle
 
 ''' <summary>
-''' The jobs of ../shared/JOBS.md, each through Form1 as Sub Main creates and shows it. A timer
+''' The program's jobs, each through Form1 as Sub Main creates and shows it. A timer
 ''' answers the dialogs that a job opens, as a person would.
 ''' </summary>
 Public Class Form1Tests
