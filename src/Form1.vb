@@ -149,11 +149,11 @@ Public Class Form1
             ' the target box is relatively wider than the image, height is the limit; otherwise
             ' width is. For example, a 1000x2000 image in a 640x480 box gives 1,280,000 >=
             ' 480,000, so the result is 240x480.
-            If Int(dimWidth * originalHeight) >= Int(dimHeight * originalWidth) Then
+            If dimWidth * originalHeight >= dimHeight * originalWidth Then
                 ' The division gives a Double, which is rounded when stored in the Integer.
                 newWidth = (originalWidth * dimHeight) / originalHeight
                 newHeight = dimHeight
-            ElseIf Int(dimWidth * originalHeight) < Int(dimHeight * originalWidth) Then
+            ElseIf dimWidth * originalHeight < dimHeight * originalWidth Then
                 newHeight = (dimWidth * originalHeight) / originalWidth
                 newWidth = dimWidth
             End If
@@ -248,10 +248,10 @@ Public Class Form1
             originalHeight = OriginalImage.Height
             originalWidth = OriginalImage.Width
 
-            If Int(dimWidth * originalHeight) >= Int(dimHeight * originalWidth) Then
+            If dimWidth * originalHeight >= dimHeight * originalWidth Then
                 newWidth = (originalWidth * dimHeight) / originalHeight
                 newHeight = dimHeight
-            ElseIf Int(dimWidth * originalHeight) < Int(dimHeight * originalWidth) Then
+            ElseIf dimWidth * originalHeight < dimHeight * originalWidth Then
                 newHeight = (dimWidth * originalHeight) / originalWidth
                 newWidth = dimWidth
             End If
